@@ -101,6 +101,14 @@ Module Module1
 
         iListenPort = 13000
         IPHostAddress = IPAddress.Parse("127.0.0.1")
+        SettingsPath = GetAppPath() & "settings.XML"
+        ThreadedMediaPlayer = New MediaPlayer
+        MediaPlayerThread = New Thread(AddressOf ThreadedMediaPlayer.Dummy)
+        CommandProcessor = New Processor
+        MyWeather = New Weather.WeatherChecker
+        AppChange = New SystemState(SystemProperty.ActiveApplication)
+        iThreadSleepTime = 50
+        iThreadMusicSleepTime = 200
 
         Try
             'Create a TCPListener to accept Socket connections. 

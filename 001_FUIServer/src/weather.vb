@@ -78,9 +78,9 @@ Module Weather
                 oUnits = GetConfigString("FS_WEATHER_UNITS", "f")
                 SetSetting("FS_WEATHER_START", Now.ToString)
                 olocation1code = _
-                    "http://weather.yahooapis.com/forecastrss?" & "p=" & oLoc1 & "&u=" & oUnits
+                    GetConfigString("FS_WEATHER_URL", "http://weather.yahooapis.com/forecastrss?") & "p=" & oLoc1 & "&u=" & oUnits
                 olocation2code = _
-                    "http://weather.yahooapis.com/forecastrss?" & "p=" & oLoc2 & "&u=" & oUnits
+                    GetConfigString("FS_WEATHER_URL", "http://weather.yahooapis.com/forecastrss?") & "p=" & oLoc2 & "&u=" & oUnits
 
                 ReadWeatherFeed(olocation1code, 1)
                 ReadWeatherFeed(olocation2code, 2)

@@ -11,6 +11,7 @@ Public Class IconConfig
     Private SettingsPath As String = GetAppPath() & "settings.XML"
     Private oConfig As New cConfig(SettingsPath)
     Private bChanged As Boolean = False
+    Private bExiting As Boolean = False
     Private iP As Integer
     Private iB As Integer
     Private sBrowsePath As String = "\"
@@ -460,6 +461,8 @@ Public Class IconConfig
         ' Exactly two arguments (upper bound 1) are read as page and icon. Any other count opens
         ' page 1, icon 1. CInt throws on a non-numeric argument.
         Dim strArgs() As String = sCmdArgs
+        ' The designer's initial texts have raised the change handlers; nothing is changed yet.
+        bChanged = False
         If strArgs.GetUpperBound(0) <> 1 Then
             iP = 1 : iB = 1
         Else
@@ -490,11 +493,14 @@ Public Class IconConfig
         If cboIcon.SelectedIndex >= 0 Then
             ' Icons are looked up only in the LauncherIcons folder under the application path.
             Dim strPath As String = GetAppPath() & "LauncherIcons\" & cboIcon.SelectedItem.ToString
-            pictureIcon.Image = New Bitmap(strPath)
+            pictureIcon.Image = New Bitmap(strPath.Replace("\"c, Path.DirectorySeparatorChar))
         End If
     End Sub
     Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
 
+        ' Application.Exit raises Closing, which comes back here; the first call does the work.
+        If bExiting Then Return
+        bExiting = True
         If bChanged Then
             If MsgBox("Do you want to save the changes you have made to this icon?", MsgBoxStyle.YesNo, "Save Changes?") = MsgBoxResult.Yes Then
                 SaveIconData(iP, iB)
@@ -665,7 +671,7 @@ Public Class IconConfig
     Private Sub cboWPImage_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboWPImage.SelectedIndexChanged
         If cboWPImage.SelectedIndex >= 0 Then
             Dim strPath As String = GetAppPath() & "Wallpapers\" & cboWPImage.SelectedItem.ToString
-            picWallpaper.Image = New Bitmap(strPath)
+            picWallpaper.Image = New Bitmap(strPath.Replace("\"c, Path.DirectorySeparatorChar))
         End If
     End Sub
 
@@ -680,7 +686,7 @@ Public Class IconConfig
             ' Thumbnails are stored page by page with 12 per page, so the index is (page - 1) * 12
             ' + (icon - 1). For example, page 3 icon 5 gives 24 + 4 = 28. Page 0 (Static) has no
             ' thumbnail and would give a negative index.
-            pbArray(((p - 1) * 12) + (b - 1)).Image = New Bitmap(strPath)
+            pbArray(((p - 1) * 12) + (b - 1)).Image = New Bitmap(strPath.Replace("\"c, Path.DirectorySeparatorChar))
         Else
             ' A missing icon file gets an empty 60x60 bitmap so the thumbnail still draws.
             pbArray(((p - 1) * 12) + (b - 1)).Image = New Bitmap(60, 60)
@@ -899,7 +905,7 @@ Public Class IconConfig
                 Dim bm As New Bitmap(44, 44)
                 Dim g As Graphics = Graphics.FromImage(CType(bm, Image))
                 g.DrawImage(CType(cont.Picture, Image), New Rectangle(0, 0, 44, 44), New Rectangle(0, 0, cont.Picture.Width, cont.Picture.Height), GraphicsUnit.Pixel)
-                bm.Save(GetAppPath() & "CPICS\CP" & cont.ItemId.ToString & ".PNG", System.Drawing.Imaging.ImageFormat.Png)
+                bm.Save((GetAppPath() & "CPICS\CP" & cont.ItemId.ToString & ".PNG").Replace("\"c, Path.DirectorySeparatorChar), System.Drawing.Imaging.ImageFormat.Png)
             End If
         Next
 

@@ -95,7 +95,8 @@ namespace FUIStarter
                 try
                 {
                     // run fuiserver.exe
-                    System.Diagnostics.Process.Start(GetAppPath() + "FUISERVER.EXE", "");
+                    // Mono runs FUIServer.exe from the folder its path names, so the path takes this system's separator.
+                    System.Diagnostics.Process.Start((GetAppPath() + "FUIServer.exe").Replace('\\', Path.DirectorySeparatorChar), "");
                     Cursor.Current = Cursors.WaitCursor; // change cursor to a "wait" icon
                     // Fixed wait instead of checking readiness; the launcher opens after 6 seconds
                     // whether or not the server is up.

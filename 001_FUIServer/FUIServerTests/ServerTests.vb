@@ -1,0 +1,39 @@
+Public Class ServerTests
+
+    <Fact>
+    Public Sub BadRequestsGetTheirErrorAndTheServerGoesOn()
+        Assert.Equal("HTTP/1.0 400 Bad Request" & vbCrLf & "Content-Type: text/plain" & vbCrLf & vbCrLf & "Unknown command: bogus", Ask("bogus"))
+        Assert.StartsWith("HTTP/1.0 400 Bad Request", Ask(""))
+        Assert.StartsWith("HTTP/1.0 400 Bad Request", Ask("setconfig~COLOR"))
+        Assert.StartsWith("HTTP/1.0 400 Bad Request", Ask("launch"))
+        Assert.StartsWith("HTTP/1.0 500 Internal Server Error", Ask("seek~soon"))
+        Assert.StartsWith("HTTP/1.0 500 Internal Server Error", Ask("launch~!no!such!program"))
+        Assert.Equal("OK", Body("setconfig~COLOR~red"))
+    End Sub
+
+    <Fact>
+    Public Sub APeerOtherThanTheLoopbackGetsNoReply()
+        Dim sReply As String = ""
+        Try
+            sReply = Ask("setconfig~COLOR~stranger", "127.0.0.2")
+        Catch ex As IOException
+            ' The server closed the connection.
+        End Try
+        Assert.Equal("", sReply)
+        Assert.NotEqual("stranger", Body("getconfig~COLOR"))
+    End Sub
+
+    <Fact>
+    Public Sub LaunchStartsTheProgramWithItsArguments()
+        Dim sMarker As String = Path.Combine(Environment.CurrentDirectory, "launched-by-fuiserver")
+        File.Delete(sMarker)
+        Assert.Equal("OK", Body("launch~!usr!bin!touch~launched-by-fuiserver"))
+        For i As Integer = 1 To 50
+            If File.Exists(sMarker) Then Exit For
+            Thread.Sleep(100)
+        Next
+        Assert.True(File.Exists(sMarker))
+        File.Delete(sMarker)
+    End Sub
+
+End Class
