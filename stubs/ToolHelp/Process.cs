@@ -21,6 +21,7 @@ namespace ToolHelp
 
         static string ProgramName(System.Diagnostics.Process oProcess)
         {
+            if (!oProcess.ProcessName.StartsWith("mono")) return oProcess.ProcessName + ".exe";
             try
             {
                 string sProgram = File.ReadAllText("/proc/" + oProcess.Id + "/cmdline").Split('\0')
