@@ -30,6 +30,8 @@ Module Server
             Try
                 Using oClient As New TcpClient(New IPEndPoint(IPAddress.Parse(sFrom), 0))
                     oClient.Connect("127.0.0.1", 13000)
+                    ' A server that no longer answers fails the test instead of holding it.
+                    oClient.ReceiveTimeout = 10000
                     Dim oStream As NetworkStream = oClient.GetStream()
                     Dim bRequest As Byte() = Text.Encoding.ASCII.GetBytes("GET /" & sPath & " HTTP/1.0" & vbCrLf & vbCrLf)
                     oStream.Write(bRequest, 0, bRequest.Length)

@@ -8,6 +8,16 @@ Public Class ServerTests
         Assert.StartsWith("HTTP/1.0 400 Bad Request", Ask("launch"))
         Assert.StartsWith("HTTP/1.0 500 Internal Server Error", Ask("seek~soon"))
         Assert.StartsWith("HTTP/1.0 500 Internal Server Error", Ask("launch~!no!such!program"))
+        ' A line without two spaces, or none at all, ends that connection alone.
+        For Each sLine In {"hello" & vbCrLf, ""}
+            Using oClient As New TcpClient("127.0.0.1", 13000)
+                oClient.ReceiveTimeout = 10000
+                Dim bLine As Byte() = Text.Encoding.ASCII.GetBytes(sLine)
+                oClient.GetStream().Write(bLine, 0, bLine.Length)
+                oClient.Client.Shutdown(SocketShutdown.Send)
+                Assert.Equal("", New StreamReader(oClient.GetStream()).ReadToEnd())
+            End Using
+        Next
         Assert.Equal("OK", Body("setconfig~COLOR~red"))
     End Sub
 

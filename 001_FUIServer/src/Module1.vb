@@ -184,50 +184,55 @@ ByVal hWnd As Integer _
                     'Get the client connection for a synchronous send
                     s = MyListener.AcceptSocket()
 
-                    If s.Connected Then
-                        ' Peers other than loopback are closed without reading anything.
-                        If CType(s.RemoteEndPoint, IPEndPoint).Address.ToString = "127.0.0.1" Then
+                    Try
+                        If s.Connected Then
+                            ' Peers other than loopback are closed without reading anything.
+                            If CType(s.RemoteEndPoint, IPEndPoint).Address.ToString = "127.0.0.1" Then
 
-                            s.Blocking = True 'Blocking here says something. Don't move on until you've sent one full chunk.
-                            incomingStream = New NetworkStream(s)
-                            reader = New StreamReader(incomingStream)
-                            writer = New StreamWriter(incomingStream)
-                            writer.AutoFlush = True
+                                s.Blocking = True 'Blocking here says something. Don't move on until you've sent one full chunk.
+                                incomingStream = New NetworkStream(s)
+                                reader = New StreamReader(incomingStream)
+                                writer = New StreamWriter(incomingStream)
+                                writer.AutoFlush = True
 
-                            Data = String.Empty
+                                Data = String.Empty
 
-                            'Get the data and close the connect after all data has been sent
-                            Data = reader.ReadLine
+                                'Get the data and close the connect after all data has been sent
+                                Data = reader.ReadLine
 
-                            'Clean up the incoming request
-                            Data = Data.Replace("/", "")
-                            ' Expects an HTTP-style request line. All slashes are removed, then
-                            ' the text between the first two spaces is kept. For example, "GET
-                            ' /play~a HTTP/1.1" becomes "play~a". A line without a second space
-                            ' makes Substring throw, and that exits the listen loop.
-                            Data = Data.Substring(Data.IndexOf(" ") + 1)
-                            Data = Data.Substring(0, Data.IndexOf(" "))
+                                'Clean up the incoming request
+                                Data = Data.Replace("/", "")
+                                ' Expects an HTTP-style request line. All slashes are removed, then
+                                ' the text between the first two spaces is kept. For example, "GET
+                                ' /play~a HTTP/1.1" becomes "play~a". A line without a second space
+                                ' makes Substring throw, and that closes the connection unanswered.
+                                Data = Data.Substring(Data.IndexOf(" ") + 1)
+                                Data = Data.Substring(0, Data.IndexOf(" "))
 
-                            ' Only %20 is decoded. Other percent escapes reach the processor
-                            ' unchanged.
-                            Data = Data.Replace("%20", " ")
+                                ' Only %20 is decoded. Other percent escapes reach the processor
+                                ' unchanged.
+                                Data = Data.Replace("%20", " ")
 
-                            'Build the command
-                            commands = Data.Split("~"c)
+                                'Build the command
+                                commands = Data.Split("~"c)
 
-                            CommandProcessor.Process(commands, writer)
+                                CommandProcessor.Process(commands, writer)
 
-                            reader.Close()
-                            incomingStream.Close()
+                                reader.Close()
+                                incomingStream.Close()
 
-                            s.Blocking = False
-                            s.Close()
-                        Else
-                            s.Blocking = False
-                            s.Close()
+                                s.Blocking = False
+                                s.Close()
+                            Else
+                                s.Blocking = False
+                                s.Close()
+                            End If
+
                         End If
-
-                    End If
+                    Catch ex As Exception
+                        ' A request that cannot be read or answered ends its own connection only.
+                        s.Close()
+                    End Try
 
                 End If
 

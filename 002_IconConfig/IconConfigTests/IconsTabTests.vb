@@ -60,6 +60,34 @@ Public Class IconsTabTests
     End Sub
 
     <Fact>
+    Public Sub LaunchBrowsesTheFoldersForItsTarget()
+        Dim sFolder As String = Path.Combine(Path.GetTempPath(), "iconconfig-browse")
+        Directory.CreateDirectory(Path.Combine(sFolder, "sub"))
+        File.WriteAllText(Path.Combine(sFolder, "PROG.EXE"), "")
+        Dim aParts() As String = sFolder.Split({"/"c}, StringSplitOptions.RemoveEmptyEntries)
+        Try
+            WriteSettings("LAUNCHERBG", "BLANK.PNG")
+            WithDialog({"1", "1"},
+                Sub(f)
+                    For Each sPart As String In aParts
+                        f.lstFolders.SelectedItem = sPart
+                    Next
+                    Assert.Equal({"..", "sub"}, f.lstFolders.Items.Cast(Of String)())
+                    f.lstFiles.SelectedItem = "PROG.EXE"
+                    Assert.Equal("\" & String.Join("\", aParts) & "\PROG.EXE", f.txtTarget.Text)
+
+                    ' Choosing Launch Application again starts over at the root.
+                    f.cboActionType.SelectedIndex = 1
+                    f.cboActionType.SelectedIndex = 0
+                    f.lstFolders.SelectedItem = aParts(0)
+                    Assert.Contains(aParts(1), f.lstFolders.Items.Cast(Of String)())
+                End Sub)
+        Finally
+            Directory.Delete(sFolder, True)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub DialPhoneNumberListsTheContactsNumbers()
         Dim sContacts As String = Path.Combine(Path.GetTempPath(), "iconconfig-contacts.xml")
         File.WriteAllText(sContacts, "<contacts><contact ItemId=""7"" FirstName=""Ann"" LastName=""Smith"" HomeTelephoneNumber=""555-0101"" MobileTelephoneNumber=""555-0199"" />" &

@@ -78,6 +78,15 @@ Public Class OtherTabsTests
                 Thread.Sleep(100)
             Next
             Assert.True(File.Exists(sStarted))
+
+            ' A stored wallpaper that is not in the folder is kept, and the rest is still saved.
+            WriteSettings("LAUNCHERBG", "GONE.PNG")
+            WithDialog({"1", "1"},
+                Sub(f)
+                    f.chkSuppressToday.Checked = True
+                    f.Close()
+                End Sub)
+            Assert.Equal({"GONE.PNG", "YES"}, {Setting("LAUNCHERBG"), Setting("SUPPRESSTODAY")})
         Finally
             File.Delete(sLauncher)
             File.Delete(sStarted)

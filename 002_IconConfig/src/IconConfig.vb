@@ -129,8 +129,8 @@ Public Class IconConfig
         Else
             oConfig.SetSetting("ROTATEBACKGROUND", "NO")
         End If
-        ' This expects a selected wallpaper. When no image matched, SelectedIndex stays -1.
-        oConfig.SetSetting("LAUNCHERBG", Me.cboWPImage.Items(Me.cboWPImage.SelectedIndex).ToString)
+        ' When no image matched, SelectedIndex stays -1 and the stored wallpaper is kept.
+        If Me.cboWPImage.SelectedIndex >= 0 Then oConfig.SetSetting("LAUNCHERBG", Me.cboWPImage.Items(Me.cboWPImage.SelectedIndex).ToString)
 
     End Sub
 
@@ -536,6 +536,7 @@ Public Class IconConfig
             Case 0
                 btnBrowse.Visible = False : lstFolders.Visible = True : lstFiles.Visible = True : lstContacts.Visible = False
                 ' Launch Application restarts browsing at the root folder list.
+                sBrowsePath = "\"
                 PopulateFolderList("\")
             Case 1
                 btnBrowse.Visible = False : lstFolders.Visible = False : lstFiles.Visible = False : lstContacts.Visible = False
@@ -635,6 +636,8 @@ Public Class IconConfig
     End Sub
 
     Private Sub lstFolders_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lstFolders.SelectedIndexChanged
+        ' Clearing the list for the next folder leaves no selection.
+        If Me.lstFolders.SelectedIndex < 0 Then Return
         If Me.lstFolders.SelectedItem.ToString = ".." Then
             ' This drops the last folder. For example, "\Windows\Start Menu\" loses its trailing
             ' "\", cuts at the last "\" (index 8) and re-adds one, giving "\Windows\".
@@ -906,8 +909,10 @@ Public Class IconConfig
                 Dim g As Graphics = Graphics.FromImage(CType(bm, Image))
                 g.DrawImage(CType(cont.Picture, Image), New Rectangle(0, 0, 44, 44), New Rectangle(0, 0, cont.Picture.Width, cont.Picture.Height), GraphicsUnit.Pixel)
                 bm.Save((GetAppPath() & "CPICS\CP" & cont.ItemId.ToString & ".PNG").Replace("\"c, Path.DirectorySeparatorChar), System.Drawing.Imaging.ImageFormat.Png)
+                g.Dispose() : bm.Dispose()
             End If
         Next
+        ol.Dispose()
 
     End Sub
 
