@@ -75,18 +75,18 @@ Module Weather
             Try
 
                 Dim oLoc1, oLoc2, oUnits As Object
-                Dim olocation1code, olocation2code As String
+                Dim sLocation1URL, sLocation2URL As String
                 oLoc1 = GetConfigString("FS_WEATHER_LOC1", "USNY0996")
                 oLoc2 = GetConfigString("FS_WEATHER_LOC2", "USCA0638")
                 oUnits = GetConfigString("FS_WEATHER_UNITS", "f")
                 SetSetting("FS_WEATHER_START", Now.ToString)
-                olocation1code = _
+                sLocation1URL = _
                     GetConfigString("FS_WEATHER_URL", "http://weather.yahooapis.com/forecastrss?") & "p=" & oLoc1 & "&u=" & oUnits
-                olocation2code = _
+                sLocation2URL = _
                     GetConfigString("FS_WEATHER_URL", "http://weather.yahooapis.com/forecastrss?") & "p=" & oLoc2 & "&u=" & oUnits
 
-                ReadWeatherFeed(olocation1code, 1)
-                ReadWeatherFeed(olocation2code, 2)
+                ReadWeatherFeed(sLocation1URL, 1)
+                ReadWeatherFeed(sLocation2URL, 2)
                 SetSetting("FS_WEATHER_END", Now.ToString)
             Catch ex As Exception
 

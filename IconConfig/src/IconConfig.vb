@@ -721,17 +721,17 @@ Public Class IconConfig
             Me.btnClear.Enabled = True
             Me.btnEdit.Enabled = True
         Else
-            Dim strDetailsButtonA As String
-            Dim strDetailsButtonB As String
+            Dim strIconButtonA As String
+            Dim strActionTextButtonA As String
             Dim strTitleButtonA As String
             Dim strActionA As String
 
             ' A's values are read before A is overwritten with B's, so they can then be written to
             ' B.
             strActionA = oConfig.GetSettingDefault("P" & Me.iLSP & "B" & Me.iLSB & "_ACTION", "LAUNCH")
-            strDetailsButtonA = oConfig.GetSettingDefault("P" & Me.iLSP & "B" & Me.iLSB & "_ICON", "BLANK.PNG")
+            strIconButtonA = oConfig.GetSettingDefault("P" & Me.iLSP & "B" & Me.iLSB & "_ICON", "BLANK.PNG")
             strTitleButtonA = oConfig.GetSettingDefault("P" & Me.iLSP & "B" & Me.iLSB & "_TITLE", "My Icon")
-            strDetailsButtonB = oConfig.GetSettingDefault("P" & Me.iLSP & "B" & Me.iLSB & "_ACTIONTEXT", "")
+            strActionTextButtonA = oConfig.GetSettingDefault("P" & Me.iLSP & "B" & Me.iLSB & "_ACTIONTEXT", "")
 
 
             oConfig.SetSetting("P" & Me.iLSP & "B" & Me.iLSB & "_ACTION", oConfig.GetSettingDefault("P" & iP & "B" & iB & "_ACTION", "LAUNCH"))
@@ -741,9 +741,9 @@ Public Class IconConfig
 
 
             oConfig.SetSetting("P" & iP & "B" & iB & "_ACTION", strActionA)
-            oConfig.SetSetting("P" & iP & "B" & iB & "_ICON", strDetailsButtonA)
+            oConfig.SetSetting("P" & iP & "B" & iB & "_ICON", strIconButtonA)
             oConfig.SetSetting("P" & iP & "B" & iB & "_TITLE", strTitleButtonA)
-            oConfig.SetSetting("P" & iP & "B" & iB & "_ACTIONTEXT", strDetailsButtonB)
+            oConfig.SetSetting("P" & iP & "B" & iB & "_ACTIONTEXT", strActionTextButtonA)
 
             ' This leaves swap mode and drops the selection, so Swap, Clear and Edit need a new
             ' first click.
@@ -935,7 +935,7 @@ Public Class IconConfig
     End Sub
     Private Sub lblTargetInfo_ParentChanged_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblTargetInfo.ParentChanged
     End Sub
-    Private Sub CheckBox1_CheckStateChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkWeatherEnabled.CheckStateChanged
+    Private Sub chkWeatherEnabled_CheckStateChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkWeatherEnabled.CheckStateChanged
     End Sub
 
 
