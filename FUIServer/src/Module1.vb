@@ -44,7 +44,7 @@ Module Module1
     End Sub
     Public Sub CloseSharedConfig()
 
-        If (Not (oSharedConfig Is Nothing)) Then
+        If oSharedConfig IsNot Nothing Then
             oSharedConfig = Nothing
         End If
     End Sub

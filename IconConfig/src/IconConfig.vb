@@ -41,26 +41,22 @@ Public Class IconConfig
     Public Sub PopulateWPList()
 
         Dim tmpList As New ArrayList
-        tmpList.Clear()
         Try
             Dim extn As String = "*.*"
             Dim di As New DirectoryInfo(GetAppPath() & "Wallpapers")
             Dim fia As FileInfo() = di.GetFiles(extn)
             Dim fi As FileInfo
-            Dim i As Integer = 0
             For Each fi In fia
                 tmpList.Add(fi.Name)
             Next
         Catch ex As Exception
-        Finally
-
         End Try
         tmpList.Sort()
 
         Me.cboWPImage.Items.Clear()
         Dim Entry As String
         For Each Entry In tmpList
-            Me.cboWPImage.Items.Add(Entry.ToString)
+            Me.cboWPImage.Items.Add(Entry)
         Next
         tmpList.Clear()
 
@@ -225,8 +221,6 @@ Public Class IconConfig
                 tmpList.Add(fi.Name)
             Next
         Catch ex As Exception
-        Finally
-
         End Try
         Try
             Dim extn As String = "*.LNK"
@@ -237,8 +231,6 @@ Public Class IconConfig
                 tmpList.Add(fi.Name)
             Next
         Catch ex As Exception
-        Finally
-
         End Try
         Try
             Dim extn As String = "*.URL"
@@ -249,8 +241,6 @@ Public Class IconConfig
                 tmpList.Add(fi.Name)
             Next
         Catch ex As Exception
-        Finally
-
         End Try
 
         tmpList.Sort()
@@ -258,7 +248,7 @@ Public Class IconConfig
         Me.lstFiles.Items.Clear()
         Dim Entry As String
         For Each Entry In tmpList
-            Me.lstFiles.Items.Add(Entry.ToString)
+            Me.lstFiles.Items.Add(Entry)
         Next
 
     End Sub
@@ -276,8 +266,6 @@ Public Class IconConfig
                 tmpList.Add(fi.Name)
             Next
         Catch ex As Exception
-        Finally
-
         End Try
 
         tmpList.Sort()
@@ -285,7 +273,7 @@ Public Class IconConfig
         Me.lstFiles.Items.Clear()
         Dim Entry As String
         For Each Entry In tmpList
-            Me.lstFiles.Items.Add(Entry.ToString)
+            Me.lstFiles.Items.Add(Entry)
         Next
 
     End Sub
@@ -304,8 +292,6 @@ Public Class IconConfig
             Next
         Catch ex As Exception
 
-        Finally
-
         End Try
 
         Me.lstFolders.Items.Clear()
@@ -316,7 +302,7 @@ Public Class IconConfig
         tmpList.Sort()
         Dim Entry As String
         For Each Entry In tmpList
-            Me.lstFolders.Items.Add(Entry.ToString())
+            Me.lstFolders.Items.Add(Entry)
         Next
 
         ' The file list follows sBrowsePath, not the strPath argument.
@@ -328,26 +314,22 @@ Public Class IconConfig
     Public Sub PopulateIconList()
 
         Dim tmpList As New ArrayList
-        tmpList.Clear()
         Try
             Dim extn As String = "*.PNG"
             Dim di As New DirectoryInfo(GetAppPath() & "LauncherIcons")
             Dim fia As FileInfo() = di.GetFiles(extn)
             Dim fi As FileInfo
-            Dim i As Integer = 0
             For Each fi In fia
                 tmpList.Add(fi.Name)
             Next
         Catch ex As Exception
-        Finally
-
         End Try
         tmpList.Sort()
 
         Me.cboIcon.Items.Clear()
         Dim Entry As String
         For Each Entry In tmpList
-            Me.cboIcon.Items.Add(Entry.ToString)
+            Me.cboIcon.Items.Add(Entry)
         Next
         tmpList.Clear()
 
@@ -514,8 +496,6 @@ Public Class IconConfig
 
             Catch ex As Exception
 
-            Finally
-
             End Try
         End If
         Application.Exit()
@@ -564,7 +544,7 @@ Public Class IconConfig
     Private Sub btnBrowse_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnBrowse.Click
 
         OpenFileDialog1.ShowDialog()
-        Me.txtTarget.Text = OpenFileDialog1.FileName.ToString
+        Me.txtTarget.Text = OpenFileDialog1.FileName
 
     End Sub
 
@@ -906,8 +886,8 @@ Public Class IconConfig
                 ' Each contact picture is scaled whole into 44x44 and saved as CP<ItemId>.PNG, so
                 ' a contact always maps to the same file.
                 Dim bm As New Bitmap(44, 44)
-                Dim g As Graphics = Graphics.FromImage(CType(bm, Image))
-                g.DrawImage(CType(cont.Picture, Image), New Rectangle(0, 0, 44, 44), New Rectangle(0, 0, cont.Picture.Width, cont.Picture.Height), GraphicsUnit.Pixel)
+                Dim g As Graphics = Graphics.FromImage(bm)
+                g.DrawImage(cont.Picture, New Rectangle(0, 0, 44, 44), New Rectangle(0, 0, cont.Picture.Width, cont.Picture.Height), GraphicsUnit.Pixel)
                 bm.Save((GetAppPath() & "CPICS\CP" & cont.ItemId.ToString & ".PNG").Replace("\"c, Path.DirectorySeparatorChar), System.Drawing.Imaging.ImageFormat.Png)
                 g.Dispose() : bm.Dispose()
             End If
